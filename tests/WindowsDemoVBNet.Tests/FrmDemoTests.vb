@@ -19,13 +19,21 @@ Public Class FrmDemoTests
         Directory.Delete(_folder, True)
     End Sub
 
-    Private Shared Function ClickButton(button As String, box As String, location As String) As String
+    ''' <summary>Puts location in the box of a job (Simple, Advanced or RowTemplate), clicks its button and returns Status.</summary>
+    Private Shared Function ClickButton(job As String, location As String) As String
         Using form As New frmDemo()
             form.Show()
-            form.Controls(box).Text = location
-            CType(form.Controls(button), Button).PerformClick()
+            form.Controls("txtLocation" & job).Text = location
+            CType(form.Controls("btnCreate" & job), Button).PerformClick()
             Return form.Controls("txtStatus").Text
         End Using
+    End Function
+
+    ''' <summary>Runs a job that is to succeed with no warnings, and returns the pages of its PDF.</summary>
+    Private Function CreatedPages(job As String) As String()
+        Dim file As String = Path.Combine(_folder, job & ".pdf")
+        Assert.EndsWith("] Successfully created file.", ClickButton(job, file))
+        Return PdfPages(file)
     End Function
 
     ''' <summary>The PDF's pages, as pdftotext reads them.</summary>
@@ -47,11 +55,7 @@ Public Class FrmDemoTests
 
     <Fact>
     Public Sub CreateSimplePdf_WritesTheGridOfTheSampleData()
-        Dim file As String = Path.Combine(_folder, "Simple.pdf")
-
-        Assert.EndsWith("] Successfully created file.", ClickButton("btnCreateSimple", "txtLocationSimple", file))
-
-        Dim page As String = Assert.Single(PdfPages(file))
+        Dim page As String = Assert.Single(CreatedPages("Simple"))
         Assert.Matches("EmployeeID\s+FirstName\s+LastName\s+JobTitle", page)
         Assert.Matches("1\s+Laura\s+Whitfield\s+Sales Manager", page)
         Assert.Contains("Henrik", page)
@@ -59,11 +63,7 @@ Public Class FrmDemoTests
 
     <Fact>
     Public Sub CreateAdvancedPdf_WritesTheStyledGridWithPageTexts()
-        Dim file As String = Path.Combine(_folder, "Advanced.pdf")
-
-        Assert.EndsWith("] Successfully created file.", ClickButton("btnCreateAdvanced", "txtLocationAdvanced", file))
-
-        Dim page As String = Assert.Single(PdfPages(file))
+        Dim page As String = Assert.Single(CreatedPages("Advanced"))
         Assert.Contains("Employee Report", page)
         Assert.Contains("Report Date: ", page)
         Assert.Matches("ID\s+First Name\s+Last Name\s+Job Title", page)
@@ -74,11 +74,7 @@ Public Class FrmDemoTests
 
     <Fact>
     Public Sub CreateRowTemplatePdf_WritesOneBlockPerDefectOverTwoPages()
-        Dim file As String = Path.Combine(_folder, "RowTemplate.pdf")
-
-        Assert.EndsWith("] Successfully created file.", ClickButton("btnCreateRowTemplate", "txtLocationRowTemplate", file))
-
-        Dim pages As String() = PdfPages(file)
+        Dim pages As String() = CreatedPages("RowTemplate")
         Assert.Equal(2, pages.Length)
         Assert.Matches("Defect Id:\s*101\s+Project:\s*Payroll", pages(0))
         Assert.Matches("Notes:\s*The dash is taken as a word break.", pages(0))
@@ -88,7 +84,7 @@ Public Class FrmDemoTests
 
     <Fact>
     Public Sub AFileThatCannotBeWritten_IsAnError()
-        Dim status As String = ClickButton("btnCreateSimple", "txtLocationSimple", "")
+        Dim status As String = ClickButton("Simple", "")
 
         Assert.Contains("] Error creating PDF file (See below)." & Environment.NewLine & "Error - ", status)
     End Sub
@@ -99,7 +95,7 @@ Public Class FrmDemoTests
         UseChangedData("demodata_rowtemplate.xml", Sub(table) table.Columns.Remove("Notes"))
         Dim file As String = Path.Combine(_folder, "Warned.pdf")
 
-        Dim status As String = ClickButton("btnCreateAdvanced", "txtLocationAdvanced", file)
+        Dim status As String = ClickButton("Advanced", file)
 
         Assert.Contains("] Successfully created file with warnings (See below).", status)
         Assert.Contains("Warning - ColumnHeaderTextAlignment has 6 entries for 5 columns", status)
@@ -107,7 +103,7 @@ Public Class FrmDemoTests
         Assert.Contains("Warning - ColumnWidth has 6 entries for 5 columns", status)
         Assert.Matches("ID\s+First Name\s+Last Name\s+Job Title\s+HireDate\s*\n", PdfPages(file)(0))
 
-        status = ClickButton("btnCreateRowTemplate", "txtLocationRowTemplate", file)
+        status = ClickButton("RowTemplate", file)
 
         Assert.Contains("] Successfully created file with warnings (See below).", status)
         Assert.Contains("Warning - DataItem FieldName 'Notes' is not a column", status)
@@ -121,11 +117,8 @@ Public Class FrmDemoTests
                                                table.ImportRow(row)
                                            Next
                                        End Sub)
-        Dim file As String = Path.Combine(_folder, "Long.pdf")
 
-        Assert.EndsWith("] Successfully created file.", ClickButton("btnCreateAdvanced", "txtLocationAdvanced", file))
-
-        Dim pages As String() = PdfPages(file)
+        Dim pages As String() = CreatedPages("Advanced")
         Assert.Equal(2, pages.Length)
         For i As Integer = 0 To 1
             Assert.Matches("ID\s+First Name\s+Last Name\s+Job Title", pages(i))
